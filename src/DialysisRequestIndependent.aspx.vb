@@ -7,6 +7,7 @@ Imports System.Web.UI.WebControls
 
 Partial Public Class Dialysis_DialysisRequestIndependent
     Inherits System.Web.UI.Page
+    Implements System.Web.SessionState.IRequiresSessionState
 
     Private objDialysisdto As Dialysis = New Dialysis
     Private objDialysisBLL As Cylaza.Sysatro.CAS.Domain.DialysisBLL = New DialysisBLL
@@ -438,7 +439,7 @@ Partial Public Class Dialysis_DialysisRequestIndependent
             If txt_AntiCoag.Value <> "" Then
                 txt_AntiCoagType.Disabled = False
             End If
-            txt_Dosage.Value = IIf(((Not IsDBNull(dtRow("PRN_DOSAGE")) = True) AndAlso (dtRow("PRN_DIALYSATE") > 0)), dtRow("PRN_DOSAGE"), "")
+            txt_Dosage.Value = IIf(((Not IsDBNull(dtRow("PRN_DOSAGE")) = True) AndAlso (dtRow("PRN_DOSAGE") > 0)), dtRow("PRN_DOSAGE"), "")
             txt_Infusion.Value = IIf(((Not IsDBNull(dtRow("PRN_INFUICION")) = True) AndAlso (dtRow("PRN_INFUICION") > 0)), dtRow("PRN_INFUICION"), "")
             txt_bloodflowrate.Value = IIf(((Not IsDBNull(dtRow("PRN_PUMPSPEED")) = True) AndAlso (dtRow("PRN_PUMPSPEED") > 0)), dtRow("PRN_PUMPSPEED"), "")
             txt_dialysateflowrate.Value = IIf(((Not IsDBNull(dtRow("PRN_DIALYSATE")) = True) AndAlso (dtRow("PRN_DIALYSATE") > 0)), dtRow("PRN_DIALYSATE"), "")
