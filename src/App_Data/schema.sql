@@ -1,0 +1,123 @@
+-- Dialysis request schema (PostgreSQL).
+CREATE TABLE PATIENT (
+    PT_NO       VARCHAR(20) PRIMARY KEY,
+    PTC_PTNAME  VARCHAR(100) NOT NULL,
+    PTC_SEX     VARCHAR(1),
+    PTD_DOB     DATE,
+    PTC_PRADD1  VARCHAR(100),
+    PTC_PRADD2  VARCHAR(100),
+    PTC_PRADD3  VARCHAR(100),
+    PTC_PRADD4  VARCHAR(100)
+);
+
+CREATE TABLE DOCTOR (
+    DO_CODE     VARCHAR(10) PRIMARY KEY,
+    DOC_NAME    VARCHAR(100) NOT NULL
+);
+
+CREATE TABLE OP_CONSULT (
+    OPN_KEY         BIGINT PRIMARY KEY,
+    PT_NO           VARCHAR(20) NOT NULL REFERENCES PATIENT,
+    DO_CODE         VARCHAR(10) NOT NULL REFERENCES DOCTOR,
+    OPN_VISITSLNO   INTEGER NOT NULL,
+    OPD_VISITDATE   DATE NOT NULL,
+    OPC_CANCEL      VARCHAR(1) NOT NULL DEFAULT 'N'
+);
+
+CREATE TABLE IP_CONSULT (
+    IP_NO           VARCHAR(20) PRIMARY KEY,
+    PT_NO           VARCHAR(20) NOT NULL REFERENCES PATIENT,
+    DO_CODE         VARCHAR(10) NOT NULL REFERENCES DOCTOR,
+    IPD_ADMITDATE   DATE NOT NULL
+);
+
+CREATE TABLE DIAL_FREQUENCY (
+    DF_CODE     VARCHAR(10) PRIMARY KEY,
+    DFC_DESC    VARCHAR(100) NOT NULL
+);
+
+CREATE TABLE DIALYSIS_TYPE (
+    DTC_CODE        VARCHAR(10) PRIMARY KEY,
+    DTC_DESCRIPTION VARCHAR(100) NOT NULL
+);
+
+CREATE TABLE DIALYSATE_TYPE (
+    DT_CODE     VARCHAR(10) PRIMARY KEY,
+    DTC_DESC    VARCHAR(100) NOT NULL
+);
+
+CREATE TABLE ANTICOAGULANT (
+    AC_CODE     VARCHAR(10) PRIMARY KEY,
+    ACC_DESC    VARCHAR(100) NOT NULL
+);
+
+CREATE TABLE ANTICOAG_TYPE (
+    AC_TYCODE   VARCHAR(10) PRIMARY KEY,
+    AC_CODE     VARCHAR(10) NOT NULL REFERENCES ANTICOAGULANT,
+    ACC_TYPE    VARCHAR(100) NOT NULL
+);
+
+CREATE TABLE COMMORBIDITY (
+    CBC_CODE        VARCHAR(10) PRIMARY KEY,
+    CBC_DESCRIPTION VARCHAR(100) NOT NULL
+);
+
+CREATE TABLE PATIENT_COMMORBIDITY (
+    PT_NO       VARCHAR(20) NOT NULL REFERENCES PATIENT,
+    CBC_CODE    VARCHAR(10) NOT NULL REFERENCES COMMORBIDITY,
+    PCC_STATUS  VARCHAR(1) NOT NULL,
+    US_CODE     VARCHAR(20),
+    PCD_EDITDATE TIMESTAMP NOT NULL DEFAULT now(),
+    PRIMARY KEY (PT_NO, CBC_CODE)
+);
+
+CREATE TABLE DIALYSIS_PRESC (
+    DP_SLNO             BIGINT PRIMARY KEY,
+    OPN_KEY             BIGINT REFERENCES OP_CONSULT,
+    PT_NO               VARCHAR(20) NOT NULL REFERENCES PATIENT,
+    DO_CODE             VARCHAR(10) REFERENCES DOCTOR,
+    DPN_VISITSLNO       INTEGER,
+    DPD_VISITDATE       DATE,
+    HO_CODE             VARCHAR(10),
+    DPD_REQDATE         TIMESTAMP,
+    DPD_STARTDATE       DATE,
+    DPD_EDITDATE        TIMESTAMP,
+    DF_CODE             VARCHAR(10) REFERENCES DIAL_FREQUENCY,
+    DPN_DRYWEIGHT       NUMERIC(5,2),
+    DTC_CODE            VARCHAR(10) REFERENCES DIALYSIS_TYPE,
+    DT_CODE             VARCHAR(10) REFERENCES DIALYSATE_TYPE,
+    DPN_DURATION        INTEGER,
+    PRC_HEPARENMODEL    VARCHAR(1),
+    AC_CODE             VARCHAR(10) REFERENCES ANTICOAGULANT,
+    AC_TYCODE           VARCHAR(10) REFERENCES ANTICOAG_TYPE,
+    PRN_DOSAGE          NUMERIC(7,2),
+    PRN_INFUICION       NUMERIC(7,2),
+    PRN_PUMPSPEED       NUMERIC(7,2),
+    PRN_DIALYSATE       NUMERIC(7,2),
+    DPC_HBV             VARCHAR(1),
+    DPC_HCV             VARCHAR(1),
+    DPC_HIV             VARCHAR(1),
+    DPC_HBSAB           VARCHAR(1),
+    DPD_HBV_DATE        DATE,
+    DPD_HCV_DATE        DATE,
+    DPD_HIV_DATE        DATE,
+    DPD_HBSAB_DATE      DATE,
+    DVC_PATIENTSTATUS   VARCHAR(1),
+    PRC_REMARK          VARCHAR(2300),
+    DPC_CONTAGIOUS      VARCHAR(1),
+    US_CODE             VARCHAR(20)
+);
+
+INSERT INTO DIAL_FREQUENCY VALUES ('F1', 'Once a week'), ('F2', 'Twice a week'), ('F3', 'Thrice a week'),
+    ('F4', 'Alternate days'), ('F5', 'Daily');
+INSERT INTO DIALYSIS_TYPE VALUES ('HD', 'Haemodialysis'), ('HDF', 'Haemodiafiltration'), ('SLED', 'Sustained low efficiency dialysis'),
+    ('CRRT', 'Continuous renal replacement therapy'), ('UF', 'Isolated ultrafiltration');
+INSERT INTO DIALYSATE_TYPE VALUES ('BIC', 'Bicarbonate'), ('ACE', 'Acetate'), ('LK', 'Low potassium bicarbonate'),
+    ('HCA', 'High calcium bicarbonate');
+INSERT INTO ANTICOAGULANT VALUES ('HEP', 'Heparin'), ('LMWH', 'Low molecular weight heparin'), ('CIT', 'Citrate'),
+    ('NONE', 'No anticoagulant');
+INSERT INTO ANTICOAG_TYPE VALUES ('HEPB', 'HEP', 'Bolus'), ('HEPI', 'HEP', 'Bolus and infusion'), ('HEPT', 'HEP', 'Tight heparin'),
+    ('ENOX', 'LMWH', 'Enoxaparin'), ('DALT', 'LMWH', 'Dalteparin'), ('RCA', 'CIT', 'Regional citrate'),
+    ('SAL', 'NONE', 'Saline flushes');
+INSERT INTO COMMORBIDITY VALUES ('DM', 'Diabetes mellitus'), ('HTN', 'Hypertension'), ('CAD', 'Coronary artery disease'),
+    ('CHF', 'Heart failure'), ('COPD', 'Chronic lung disease'), ('CVA', 'Stroke'), ('PVD', 'Peripheral vascular disease');
