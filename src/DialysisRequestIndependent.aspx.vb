@@ -51,23 +51,23 @@ Partial Public Class Dialysis_DialysisRequestIndependent
                                 lblname.InnerText = dtv.Rows(0)("PTC_PTNAME").ToString.Trim
                                 lblAge.InnerText = GetGender(dtv.Rows(0)("PTC_SEX")) & "/" & dtv.Rows(0)("PtAge").ToString.Trim
 
-                                If Not IsDBNull(dtv.Rows(0)("PTC_PRADD1").ToString.Trim) Then
+                                If Not IsDBNull(dtv.Rows(0)("PTC_PRADD1")) Then
                                     Add = dtv.Rows(0)("PTC_PRADD1").ToString.Trim & ","
                                 Else
                                     Add = ""
                                 End If
 
-                                If Not IsDBNull(dtv.Rows(0)("PTC_PRADD2").ToString.Trim) Then
+                                If Not IsDBNull(dtv.Rows(0)("PTC_PRADD2")) Then
                                     Add = Add & dtv.Rows(0)("PTC_PRADD2").ToString.Trim & ","
                                 Else
                                     Add = Add & ""
                                 End If
-                                If Not IsDBNull(dtv.Rows(0)("PTC_PRADD3").ToString.Trim) Then
+                                If Not IsDBNull(dtv.Rows(0)("PTC_PRADD3")) Then
                                     Add = Add & dtv.Rows(0)("PTC_PRADD3").ToString.Trim & ","
                                 Else
                                     Add = Add & ""
                                 End If
-                                If Not IsDBNull(dtv.Rows(0)("PTC_PRADD4").ToString.Trim) Then
+                                If Not IsDBNull(dtv.Rows(0)("PTC_PRADD4")) Then
                                     Add = Add & dtv.Rows(0)("PTC_PRADD4").ToString.Trim & ","
                                 Else
                                     Add = Add & ""
@@ -109,23 +109,23 @@ Partial Public Class Dialysis_DialysisRequestIndependent
                             lblname.InnerText = dtv.Rows(0)("PTC_PTNAME").ToString.Trim
                             lblAge.InnerText = GetGender(dtv.Rows(0)("PTC_SEX")) & "/" & dtv.Rows(0)("PtAge").ToString.Trim
 
-                            If Not IsDBNull(dtv.Rows(0)("PTC_PRADD1").ToString.Trim) Then
+                            If Not IsDBNull(dtv.Rows(0)("PTC_PRADD1")) Then
                                 Add = dtv.Rows(0)("PTC_PRADD1").ToString.Trim & ","
                             Else
                                 Add = ""
                             End If
 
-                            If Not IsDBNull(dtv.Rows(0)("PTC_PRADD2").ToString.Trim) Then
+                            If Not IsDBNull(dtv.Rows(0)("PTC_PRADD2")) Then
                                 Add = Add & dtv.Rows(0)("PTC_PRADD2").ToString.Trim & ","
                             Else
                                 Add = Add & ""
                             End If
-                            If Not IsDBNull(dtv.Rows(0)("PTC_PRADD3").ToString.Trim) Then
+                            If Not IsDBNull(dtv.Rows(0)("PTC_PRADD3")) Then
                                 Add = Add & dtv.Rows(0)("PTC_PRADD3").ToString.Trim & ","
                             Else
                                 Add = Add & ""
                             End If
-                            If Not IsDBNull(dtv.Rows(0)("PTC_PRADD4").ToString.Trim) Then
+                            If Not IsDBNull(dtv.Rows(0)("PTC_PRADD4")) Then
                                 Add = Add & dtv.Rows(0)("PTC_PRADD4").ToString.Trim & ","
                             Else
                                 Add = Add & ""

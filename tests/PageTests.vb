@@ -45,10 +45,10 @@ Public Class PageTests
     End Sub
 
     <Test> Public Sub ModuleDDShowsThePatientBanner()
-        Dim html As String = New Site().Open(OpQuery & "&Module=DD")
-        Assert.That(html, Does.Contain("<label id=""lblname"" class=""RedRoundBox"">Anand Kumar</label>"))
-        Assert.That(html, Does.Match("<label id=""lblAge"">Male/\d+</label>"))
-        Assert.That(html, Does.Contain("<label id=""lbladd"">12 Lake Road,Kadavanthra,Kochi,Kerala</label>"))
+        Dim html As String = New Site().Open("Pt_No=P0002&OPIP=OP&visitno=1&visitdate=15/12/2026&DoCode=D002&Module=DD")
+        Assert.That(html, Does.Contain("<label id=""lblname"" class=""RedRoundBox"">Mary Joseph</label>"))
+        Assert.That(html, Does.Match("<label id=""lblAge"">Female/\d+</label>"))
+        Assert.That(html, Does.Contain("<label id=""lbladd"">4 Church Street,Thrissur,Kerala</label>"))
         Assert.That(New Site().Open(OpQuery), Does.Not.Contain("id=""PatientInfo"""))
     End Sub
 
