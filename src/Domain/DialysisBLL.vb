@@ -72,22 +72,20 @@ Namespace Cylaza.Sysatro.CAS.Domain
                 dialysis.PumpSpeed, dialysis.DialysateFlow, dialysis.HepatitisB, dialysis.HepatitisC, dialysis.HIV, dialysis.HBsAb,
                 NullIfEmpty(dialysis.HepBDate), NullIfEmpty(dialysis.HepCDate), NullIfEmpty(dialysis.HivDate), NullIfEmpty(dialysis.HbsAbDate),
                 dialysis.PatientStatus, dialysis.Remarks, dialysis.IsContagious}
-            Dim sql As String
-            If pageMode = "Add" Then
-                sql = "INSERT INTO DIALYSIS_PRESC (DP_SLNO, " & String.Join(", ", columns) & ") VALUES (@p" & columns.Length & ", " & _
-                      String.Join(", ", columns.Select(Function(c, i) "@p" & i)) & ")"
-            ElseIf pageMode = "Edit" Then
-                sql = "UPDATE DIALYSIS_PRESC SET " & String.Join(", ", columns.Select(Function(c, i) c & " = @p" & i)) & _
-                      " WHERE DP_SLNO = @p" & columns.Length
-            Else
+            If pageMode <> "Add" AndAlso pageMode <> "Edit" Then
                 Return False
             End If
 
             Using conn As NpgsqlConnection = Connect()
                 Using tran As NpgsqlTransaction = conn.BeginTransaction
+                    Dim sql As String
                     If pageMode = "Add" Then
+                        sql = "INSERT INTO DIALYSIS_PRESC (DP_SLNO, " & String.Join(", ", columns) & ") VALUES (@p" & columns.Length & ", " & _
+                              String.Join(", ", columns.Select(Function(c, i) "@p" & i)) & ")"
                         values.Add(Command(conn, "SELECT COALESCE(MAX(DP_SLNO), 0) + 1 FROM DIALYSIS_PRESC").ExecuteScalar)
                     Else
+                        sql = "UPDATE DIALYSIS_PRESC SET " & String.Join(", ", columns.Select(Function(c, i) c & " = @p" & i)) & _
+                              " WHERE DP_SLNO = @p" & columns.Length
                         values.Add(dialysis.DPslno)
                     End If
                     If Command(conn, sql, values.ToArray).ExecuteNonQuery = 0 Then
