@@ -12,9 +12,16 @@ Partial Public Class Dialysis_DialysisRequestIndependent
     Private objDialysisdto As Dialysis = New Dialysis
     Private objDialysisBLL As Cylaza.Sysatro.CAS.Domain.DialysisBLL = New DialysisBLL
     Private _opConsultBll As OpConsultBLL = New OpConsultBLL
-    Public Shared Pagemode As String
+    Public Property Pagemode As String
+        Get
+            Return ViewState("Pagemode")
+        End Get
+        Set(ByVal value As String)
+            ViewState("Pagemode") = value
+        End Set
+    End Property
     Private _opConsulDto As New OpConsultDto
-    Dim objDbFun As GenFunction
+    Dim objDbFun As New GenFunction
     Private _ipConsultDto As New IPConsultDto
     Private _ipConsultBll As New IPConsultBLL
     Private Add As String = ""
@@ -253,6 +260,7 @@ Partial Public Class Dialysis_DialysisRequestIndependent
                 'Fill Patient commorbidities
                 LoadCommodities()
             Else
+                btSave.Disabled = False
                 ShowMessage("Unable to save dialysis details.", True)
                 objGen.RunScript(Me, "ShowError('Error','Unable to save dialysis details.');", True)
             End If
@@ -620,6 +628,7 @@ Partial Public Class Dialysis_DialysisRequestIndependent
                 objDialysisdto.OPNKey = _opConsulDto.OpnKey
             Else
                 objDialysisdto.OPNKey = 0
+                _opConsulDto = New OpConsultDto
             End If
             If Request("Cmodule") = "NS" Or Request("Cmodule") = "WI" Then
                 _opConsulDto.DoctorCode = Request("DoCode")
@@ -803,6 +812,7 @@ Partial Public Class Dialysis_DialysisRequestIndependent
         Catch ex As Exception
             objDbFun.RunScript(Me, "ShowError('Error','Error Occured ');", True)
             objDbFun.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
+            Throw
         End Try
     End Sub
 

@@ -26,7 +26,7 @@ Public Class CoreTests
     End Sub
 
     <Test> Public Sub AnExceptionInAHandlerShowsTheErrorAndIsLogged()
-        Dim log As String = Path.Combine(Site.Root, "src/App_Data/app.log")
+        Dim log As String = Site.LogFile
         Dim before As Long = If(File.Exists(log), New FileInfo(log).Length, 0)
         Assert.That(New Site().Open("Pt_No=P0001&OPIP=OP&DPSLNO=abc"), Does.Contain("ShowError('Error','Error Occured ');"))
         Using reader As New StreamReader(log)

@@ -1,3 +1,5 @@
+Imports System.IO
+
 ' One test a job of the page, driven over HTTP as a browser does, and checked in the database.
 Public Class PageTests
 
@@ -31,6 +33,7 @@ Public Class PageTests
         Assert.That(html, Does.Contain("name=""chkcommorbidities$1"" value=""CAD"""))
         Assert.That(Site.Value(html, "txt_StartDate"), Iz.Empty)
         Assert.That(html, Does.Not.Contain("Previous Requests("))
+        Assert.That(html, Does.Contain("onkeypress=""return numOnly($(&#39;#txt_duration&#39;));"""))
     End Sub
 
     <Test> Public Sub OpenFillsTheLatestRequestOfTheConsultationAndListsThePatientsRequests()
@@ -82,9 +85,15 @@ Public Class PageTests
                     Iz.EqualTo("P0001D0011001F2HDBIC65.50H1U012026-12-20"))
         Assert.That(Site.Scalar("SELECT string_agg(CBC_CODE || PCC_STATUS, ',' ORDER BY CBC_CODE) FROM PATIENT_COMMORBIDITY"), Iz.EqualTo("CADN,CHFN,COPDN,CVAN,DMN,HTNY,PVDN"))
 
+        Call New Site().Open("Pt_No=P0002&OPIP=OP&visitno=1&visitdate=15/12/2026&DoCode=D002")
         Save(site, OpQuery, html, New Dictionary(Of String, String) From {{"txt_dryweight", "70"}, {"chkcommorbidities$4", Nothing}})
         Assert.That(Site.Scalar("SELECT COUNT(*) || ' ' || MAX(DPN_DRYWEIGHT) FROM DIALYSIS_PRESC"), Iz.EqualTo("1 70.00"))
         Assert.That(Site.Scalar("SELECT COUNT(*) FROM PATIENT_COMMORBIDITY WHERE PCC_STATUS = 'Y'"), Iz.EqualTo(0))
+
+        Dim logged As Integer = If(File.Exists(Site.LogFile), File.ReadAllText(Site.LogFile).Length, 0)
+        Assert.That(Save(site, OpQuery, html, RequestWith("txt_StartDate", "20.12.2026")), Does.Contain("ShowError('Error','Error Occured ');"))
+        Assert.That(File.ReadAllText(Site.LogFile).Substring(logged), Does.Contain("Method : FillDialysisDTO , Exception: String was not recognized"))
+        Assert.That(Site.Scalar("SELECT COUNT(*) || ' ' || MAX(DPN_DRYWEIGHT) FROM DIALYSIS_PRESC"), Iz.EqualTo("1 70.00"))
     End Sub
 
     <Test> Public Sub NewClearsTheFormAndKeepsTheListOfRequests()

@@ -11,6 +11,7 @@ Public Class Site
     Public Shared ReadOnly BaseUrl As String = "http://127.0.0.1:" & If(Environment.GetEnvironmentVariable("PORT"), "8080")
     Public Const PagePath As String = "/Dialysis/DialysisRequestIndependent.aspx"
     Public Shared ReadOnly Root As String = Path.GetFullPath(Path.Combine(TestContext.CurrentContext.TestDirectory, "../../../.."))
+    Public Shared ReadOnly LogFile As String = Path.Combine(Root, "src/App_Data/app.log")
 
     Public ReadOnly Client As HttpClient
 

@@ -274,7 +274,7 @@ Namespace ASP
             Me.txt_dryweight = ctrl
             ctrl.ID = "txt_dryweight"
             CType(ctrl, IAttributeAccessor).SetAttribute("onblur", "return ValidateDecimal(this.id, 3, 2)")
-            CType(ctrl, IAttributeAccessor).SetAttribute("onkeypress", "Return numOnly($('#txt_dryweight'));")
+            CType(ctrl, IAttributeAccessor).SetAttribute("onkeypress", "return numDotOnly(event);")
             CType(ctrl, IAttributeAccessor).SetAttribute("type", "text")
             CType(ctrl, IAttributeAccessor).SetAttribute("class", "Mandatory")
             CType(ctrl, IAttributeAccessor).SetAttribute("style", "width: 50px; text-align: right")
@@ -307,7 +307,7 @@ Namespace ASP
             Dim ctrl As New HtmlInputText()
             Me.txt_duration = ctrl
             ctrl.ID = "txt_duration"
-            CType(ctrl, IAttributeAccessor).SetAttribute("onkeypress", "Return numOnly($('#txt_duration'));")
+            CType(ctrl, IAttributeAccessor).SetAttribute("onkeypress", "return numOnly($('#txt_duration'));")
             CType(ctrl, IAttributeAccessor).SetAttribute("type", "text")
             CType(ctrl, IAttributeAccessor).SetAttribute("style", "width: 50px; text-align: right")
             ctrl.MaxLength = 3
