@@ -1,4 +1,3 @@
-Imports System.IO
 Imports Cylaza.Sysatro.CAS.Core
 
 Public Class CoreTests
@@ -26,13 +25,9 @@ Public Class CoreTests
     End Sub
 
     <Test> Public Sub AnExceptionInAHandlerShowsTheErrorAndIsLogged()
-        Dim log As String = Site.LogFile
-        Dim before As Long = If(File.Exists(log), New FileInfo(log).Length, 0)
+        Dim before As Long = Site.LogLength
         Assert.That(New Site().Open("Pt_No=P0001&OPIP=OP&DPSLNO=abc"), Does.Contain("ShowError('Error','Error Occured ');"))
-        Using reader As New StreamReader(log)
-            reader.BaseStream.Seek(before, SeekOrigin.Begin)
-            Assert.That(reader.ReadToEnd, Does.Contain("Method : LoadPreviousPrescriptions").And.Contain("DPSLNO=abc"))
-        End Using
+        Assert.That(Site.LogSince(before), Does.Contain("Method : LoadPreviousPrescriptions").And.Contain("DPSLNO=abc"))
     End Sub
 
 End Class

@@ -1,5 +1,3 @@
-Imports System.IO
-
 ' One test a job of the page, driven over HTTP as a browser does, and checked in the database.
 Public Class PageTests
 
@@ -90,9 +88,9 @@ Public Class PageTests
         Assert.That(Site.Scalar("SELECT COUNT(*) || ' ' || MAX(DPN_DRYWEIGHT) FROM DIALYSIS_PRESC"), Iz.EqualTo("1 70.00"))
         Assert.That(Site.Scalar("SELECT COUNT(*) FROM PATIENT_COMMORBIDITY WHERE PCC_STATUS = 'Y'"), Iz.EqualTo(0))
 
-        Dim logged As Integer = If(File.Exists(Site.LogFile), File.ReadAllText(Site.LogFile).Length, 0)
+        Dim logged As Long = Site.LogLength
         Assert.That(Save(site, OpQuery, html, RequestWith("txt_StartDate", "20.12.2026")), Does.Contain("ShowError('Error','Error Occured ');"))
-        Assert.That(File.ReadAllText(Site.LogFile).Substring(logged), Does.Contain("Method : FillDialysisDTO , Exception: String was not recognized"))
+        Assert.That(Site.LogSince(logged), Does.Contain("Method : FillDialysisDTO , Exception: String was not recognized"))
         Assert.That(Site.Scalar("SELECT COUNT(*) || ' ' || MAX(DPN_DRYWEIGHT) FROM DIALYSIS_PRESC"), Iz.EqualTo("1 70.00"))
     End Sub
 

@@ -78,6 +78,18 @@ Public Class Site
         Return WebUtility.HtmlDecode(Attr(Regex.Match(html, "<input [^>]*id=""" & id & """[^>]*>").Value, "value"))
     End Function
 
+    ' The log's size now: LogSince(it) reads what the site logs after that.
+    Public Shared Function LogLength() As Long
+        Return If(File.Exists(LogFile), New FileInfo(LogFile).Length, 0)
+    End Function
+
+    Public Shared Function LogSince(ByVal length As Long) As String
+        Using reader As New StreamReader(LogFile)
+            reader.BaseStream.Seek(length, SeekOrigin.Begin)
+            Return reader.ReadToEnd
+        End Using
+    End Function
+
     Public Shared Function Scalar(ByVal sql As String) As Object
         Using conn As New NpgsqlConnection(ConfigurationManager.ConnectionStrings("CAS").ConnectionString)
             conn.Open()
