@@ -94,7 +94,7 @@ Partial Public Class Dialysis_DialysisRequestIndependent
                 FillCheckboxList()
 
                 'Fill Patient commorbidities
-                LoadCommodities()
+                LoadPatientCommorbidities()
             Catch ex As Exception
                 objGen.RunScript(Me, "ShowError('Error','Error Occured ');", True)
                 objGen.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, _
@@ -172,7 +172,7 @@ Partial Public Class Dialysis_DialysisRequestIndependent
         chkcommorbidities.DataBind()
     End Sub
 
-    Public Sub LoadCommodities()
+    Public Sub LoadPatientCommorbidities()
 
         Dim objGen As New GenFunction
         Try
@@ -258,7 +258,7 @@ Partial Public Class Dialysis_DialysisRequestIndependent
                 LoadPreviousPrescriptions(_opConsulDto.OpnKey, Request("DPSLNO"))
 
                 'Fill Patient commorbidities
-                LoadCommodities()
+                LoadPatientCommorbidities()
             Else
                 btSave.Disabled = False
                 ShowMessage("Unable to save dialysis details.", True)
