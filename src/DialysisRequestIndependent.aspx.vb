@@ -24,7 +24,7 @@ Partial Public Class Dialysis_DialysisRequestIndependent
     Dim objDbFun As New GenFunction
     Private _ipConsultDto As New IPConsultDto
     Private _ipConsultBll As New IPConsultBLL
-    Private Add As String = ""
+    Private Address As String = ""
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
 
         Dim objGen As New GenFunction
@@ -59,27 +59,27 @@ Partial Public Class Dialysis_DialysisRequestIndependent
                                 lblAge.InnerText = GetGender(dtv.Rows(0)("PTC_SEX")) & "/" & dtv.Rows(0)("PtAge").ToString.Trim
 
                                 If Not IsDBNull(dtv.Rows(0)("PTC_PRADD1")) Then
-                                    Add = dtv.Rows(0)("PTC_PRADD1").ToString.Trim & ","
+                                    Address = dtv.Rows(0)("PTC_PRADD1").ToString.Trim & ","
                                 Else
-                                    Add = ""
+                                    Address = ""
                                 End If
 
                                 If Not IsDBNull(dtv.Rows(0)("PTC_PRADD2")) Then
-                                    Add = Add & dtv.Rows(0)("PTC_PRADD2").ToString.Trim & ","
+                                    Address = Address & dtv.Rows(0)("PTC_PRADD2").ToString.Trim & ","
                                 Else
-                                    Add = Add & ""
+                                    Address = Address & ""
                                 End If
                                 If Not IsDBNull(dtv.Rows(0)("PTC_PRADD3")) Then
-                                    Add = Add & dtv.Rows(0)("PTC_PRADD3").ToString.Trim & ","
+                                    Address = Address & dtv.Rows(0)("PTC_PRADD3").ToString.Trim & ","
                                 Else
-                                    Add = Add & ""
+                                    Address = Address & ""
                                 End If
                                 If Not IsDBNull(dtv.Rows(0)("PTC_PRADD4")) Then
-                                    Add = Add & dtv.Rows(0)("PTC_PRADD4").ToString.Trim & ","
+                                    Address = Address & dtv.Rows(0)("PTC_PRADD4").ToString.Trim & ","
                                 Else
-                                    Add = Add & ""
+                                    Address = Address & ""
                                 End If
-                                lbladd.InnerText = Add.TrimEnd(","c)
+                                lbladd.InnerText = Address.TrimEnd(","c)
                             End If
                         End If
                     End If
@@ -117,27 +117,27 @@ Partial Public Class Dialysis_DialysisRequestIndependent
                             lblAge.InnerText = GetGender(dtv.Rows(0)("PTC_SEX")) & "/" & dtv.Rows(0)("PtAge").ToString.Trim
 
                             If Not IsDBNull(dtv.Rows(0)("PTC_PRADD1")) Then
-                                Add = dtv.Rows(0)("PTC_PRADD1").ToString.Trim & ","
+                                Address = dtv.Rows(0)("PTC_PRADD1").ToString.Trim & ","
                             Else
-                                Add = ""
+                                Address = ""
                             End If
 
                             If Not IsDBNull(dtv.Rows(0)("PTC_PRADD2")) Then
-                                Add = Add & dtv.Rows(0)("PTC_PRADD2").ToString.Trim & ","
+                                Address = Address & dtv.Rows(0)("PTC_PRADD2").ToString.Trim & ","
                             Else
-                                Add = Add & ""
+                                Address = Address & ""
                             End If
                             If Not IsDBNull(dtv.Rows(0)("PTC_PRADD3")) Then
-                                Add = Add & dtv.Rows(0)("PTC_PRADD3").ToString.Trim & ","
+                                Address = Address & dtv.Rows(0)("PTC_PRADD3").ToString.Trim & ","
                             Else
-                                Add = Add & ""
+                                Address = Address & ""
                             End If
                             If Not IsDBNull(dtv.Rows(0)("PTC_PRADD4")) Then
-                                Add = Add & dtv.Rows(0)("PTC_PRADD4").ToString.Trim & ","
+                                Address = Address & dtv.Rows(0)("PTC_PRADD4").ToString.Trim & ","
                             Else
-                                Add = Add & ""
+                                Address = Address & ""
                             End If
-                            lbladd.InnerText = Add.TrimEnd(","c)
+                            lbladd.InnerText = Address.TrimEnd(","c)
                         End If
                     End If
                 End If
