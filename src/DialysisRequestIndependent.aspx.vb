@@ -29,8 +29,6 @@ Partial Public Class Dialysis_DialysisRequestIndependent
 
         Dim objGen As New GenFunction
         objGen.CheckSession()
-        Dim Cmodule As String
-        Cmodule = Request("Cmodule")
         If Request("Cmodule") = "NS" Or Request("Cmodule") = "WI" Then
             RunScript("$('#docDetails').css('display','none');", True)
             RunScript("$('#DivRightCloseButton').css('display','none');", True)
@@ -149,9 +147,8 @@ Partial Public Class Dialysis_DialysisRequestIndependent
         Else
             Me.PatientInfo.Visible = False
         End If
-        Dim _gen As New GenFunction
-        _gen.RunScript(Me, "DrawPicker();", False)
-        _gen.RunScript(Me, "EnableControls();", False)
+        objGen.RunScript(Me, "DrawPicker();", False)
+        objGen.RunScript(Me, "EnableControls();", False)
     End Sub
 
     Private Sub RunScript(ByVal Script As String, Optional ByVal addScriptTag As Boolean = False)
@@ -159,7 +156,7 @@ Partial Public Class Dialysis_DialysisRequestIndependent
             Script = "$(document).ready(function() {   " & Script & "});"
         End If
 
-        ScriptManager.RegisterClientScriptBlock(CType(Me, Page), Me.GetType, (DateTime.Now.ToString("yyyyMMddHHmmss") & CStr(Rnd(1500))), Script, True)
+        ScriptManager.RegisterClientScriptBlock(Me, Me.GetType, (DateTime.Now.ToString("yyyyMMddHHmmss") & CStr(Rnd(1500))), Script, True)
     End Sub
 
     Private Sub FillCheckboxList()
@@ -289,7 +286,6 @@ Partial Public Class Dialysis_DialysisRequestIndependent
         Try
             Dim _dtPresc As DataTable
             Dim _dtPrevPresc As DataTable
-            Dim msg As String = ""
             Dim DialysisBLL As New DialysisBLL
 
             If (opnKey > 0) Or (DpSlno > 0) Then
@@ -340,7 +336,6 @@ Partial Public Class Dialysis_DialysisRequestIndependent
         Dim objGen As New GenFunction
         Dim divString As String = ""
         Dim DateString As String = ""
-        Dim DoctorString As String = ""
         Dim liString As String = ""
         Try
             lblPresc.InnerHtml = "Previous Requests(" & _dtPresc.Rows.Count & ")"
